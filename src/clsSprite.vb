@@ -57,7 +57,7 @@ Public Class clsSprite
         Dim bmp As Bitmap
         Dim c As Color
         Try
-            bmp = DirectCast(System.Drawing.Bitmap.FromFile(strImageName), System.Drawing.Bitmap)
+            bmp = DirectCast(System.Drawing.Bitmap.FromFile(strImageName.Replace("\"c, IO.Path.DirectorySeparatorChar)), System.Drawing.Bitmap)
             ' The top-left pixel's colour becomes transparent throughout the image, so each image
             ' needs its background colour at 0,0.
             c = bmp.GetPixel(0, 0)

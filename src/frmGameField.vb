@@ -78,7 +78,7 @@ Public Class frmGameField
 	
 	Private Sub frmGameField_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.HandleCreated
 		
-		picGameField.BackgroundImage = System.Drawing.Image.FromFile(System.Windows.Forms.Application.StartupPath & "\images\background.bmp")
+		picGameField.BackgroundImage = System.Drawing.Image.FromFile((System.Windows.Forms.Application.StartupPath & "\Images\background.bmp").Replace("\"c, System.IO.Path.DirectorySeparatorChar))
 		
 	End Sub
 End Class
