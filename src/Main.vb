@@ -111,6 +111,9 @@ Module Main
 
             ' Each game gets a new field form, so this one is freed before the menu shows again.
             WinGameField.Dispose()
+            ' Mono keeps the last result when the menu is closed with its window button, and PLAY's
+            ' OK would start another game.
+            sForm.DialogResult = DialogResult.None
         Loop
 
         ' Music still playing when the menu is left is stopped here.

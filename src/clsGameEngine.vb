@@ -480,7 +480,8 @@ Public Class clsGameEngine
         ScreenWinHandle = WinHandle
         ' GameOver and Paused are set before CreateGameMessages runs, so objGameMessages(1) may
         ' still be Nothing here. The setters' empty Catch blocks keep that from stopping this
-        ' method.
+        ' method. The engine lives across games, so Enter must confirm each game over anew.
+        GameOverConfirmed = False
         GameOver = False
         Paused = False
         CreateUFO()

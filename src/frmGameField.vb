@@ -5,11 +5,14 @@ Imports VB = Microsoft.VisualBasic
 Public Class frmGameField
 	
 	''' <summary>
-	''' Marks the game over whenever the window closes, not only when play ends.
+	''' Marks the game over whenever the window closes, not only when play ends. The close itself is
+	''' cancelled: the frame that was running goes on drawing on the window, and Main's loop ends on
+	''' GameOver right after it and disposes the form.
 	''' </summary>
 	Private Sub frmGameField_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 		
 		objGame.GameOver = True
+		e.Cancel = True
 		
 	End Sub
 	
