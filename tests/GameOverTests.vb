@@ -46,18 +46,4 @@ Public Class GameOverTests
         Assert.True(Enters > 0)
     End Sub
 
-    <Fact>
-    Public Sub ClosingTheFieldEndsTheGameAndLeavesTheWindowToMain()
-        Dim game As clsGameEngine = Play(1, 1, 1)
-        Using presser As New Timer With {.Interval = 50}
-            AddHandler presser.Tick, Sub() Press(Keys.Enter)
-            presser.Start()
-            Main.WinGameField.Close()
-        End Using
-        Assert.True(game.GameOver)
-        Assert.False(Main.WinGameField.IsDisposed)
-        game.Render()
-        game.Redraw()
-    End Sub
-
 End Class

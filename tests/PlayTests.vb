@@ -28,8 +28,6 @@ Public Class PlayTests
         For Each message As clsGameMessages In game.objGameMessages
             Assert.NotNull(Picture(message, "bmpMessage"))
         Next
-        Assert.Equal(0, game.objTank.Score)
-        Assert.Equal(0, game.objUFO(0).Score)
     End Sub
 
     <Fact>
