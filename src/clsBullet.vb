@@ -86,10 +86,6 @@ Public Class clsBullet
 
     Public Overloads Sub MMPlay()
 
-        ' AddressOf resolves to the inherited MMPlay(Object), the overload that matches
-        ' WaitCallback.
-        Threading.ThreadPool.QueueUserWorkItem(AddressOf Me.MMPlay)
-
         ' Closing first frees the alias so that MMOpen can open it again.
         MMClose()
         MyBase.Volume = 800

@@ -146,7 +146,7 @@ Public Class clsGameEngine
                         Math.Abs((objTank.Bullets(y).Location.Y + objTank.Bullets(y).CenterY) - _
                         (objUFO(CurrentBullet).Location.Y + vel_Y + objUFO(currentBullet).CenterY)))
                     'hit??
-                    If x < ((objTank.Bullets(y).IMAGE_SIZE.X - 2) / 2 + objUFO(CurrentBullet).IMAGE_SIZE.X / 2) And x < ((objTank.Bullets(y).IMAGE_SIZE.Y - 2) / 2 + objUFO(CurrentBullet).IMAGE_SIZE.Y / 3) Then
+                    If objTank.Bullets(y).OffScreen = False And x < ((objTank.Bullets(y).IMAGE_SIZE.X - 2) / 2 + objUFO(CurrentBullet).IMAGE_SIZE.X / 2) And x < ((objTank.Bullets(y).IMAGE_SIZE.Y - 2) / 2 + objUFO(CurrentBullet).IMAGE_SIZE.Y / 3) Then
                         ' Only the local vel_X flips, so the dodge lasts for this frame's move
                         ' alone.
                         vel_X = -vel_X
@@ -349,7 +349,7 @@ Public Class clsGameEngine
                     'check bullet vs bullet
                     For cntr2 = 0 To BulletsPerUFO - 1 ' for each ufo bullets
                         tmp_X = Math.Max(Math.Abs((objTank.Bullets(currentBullet).Location.X + objTank.Bullets(currentBullet).CenterX) - (objUFO(cntr1).Bullets(cntr2).Location.X + objUFO(cntr1).Bullets(cntr2).CenterX)), Math.Abs((objTank.Bullets(currentBullet).Location.Y + objTank.Bullets(currentBullet).CenterY) - (objUFO(cntr1).Bullets(cntr2).Location.Y + objUFO(cntr1).Bullets(cntr2).CenterY)))
-                        If tmp_X < ((objTank.Bullets(currentBullet).IMAGE_SIZE.X - 2) / 2 + (objUFO(cntr1).Bullets(cntr2).IMAGE_SIZE.X - 2) / 2) And tmp_X < ((objTank.Bullets(currentBullet).IMAGE_SIZE.Y - 2) / 2 + (objUFO(cntr1).Bullets(cntr2).IMAGE_SIZE.Y - 2) / 2) Then
+                        If objUFO(cntr1).Bullets(cntr2).OffScreen = False And tmp_X < ((objTank.Bullets(currentBullet).IMAGE_SIZE.X - 2) / 2 + (objUFO(cntr1).Bullets(cntr2).IMAGE_SIZE.X - 2) / 2) And tmp_X < ((objTank.Bullets(currentBullet).IMAGE_SIZE.Y - 2) / 2 + (objUFO(cntr1).Bullets(cntr2).IMAGE_SIZE.Y - 2) / 2) Then
                             objTank.Bullets(currentBullet).OffScreen = True 'remove bullet from screen
                             objTank.Bullets(currentBullet).UnDraw(BackgroundImage, ScreenWinHandle)
                             objUFO(cntr1).Bullets(cntr2).OffScreen = True 'remove bullet from screen

@@ -42,14 +42,14 @@ Public Class clsSound
         Get
             Dim mode As String
             Dim cmd As String
-            ' The buffer holds exactly the seven characters of "playing", the only mode that
-            ' yields True. This getter also overwrites the flag that MMPlay and MMStop keep.
-            mode = Space$(7)
+            ' The buffer holds the 128 characters the device is told of, and the reply ends at its
+            ' terminator. This getter also overwrites the flag that MMPlay and MMStop keep.
+            mode = Space$(128)
             cmd = "status " & Trim$(m_SoundName) & " mode"
             mciSendString(cmd, mode, 128, 0)
 
             ' If the mode is "playing" then it's playing.
-            If mode = "playing" Then
+            If Split(mode, Chr(0))(0) = "playing" Then
                 blnIsPlaying = True
             Else
                 blnIsPlaying = False
@@ -191,15 +191,15 @@ Public Class clsSound
     Public Property VolumeLeft() As Integer
         Get
             Dim vol As String    ' The volume of the left channel.
-            ' The reply is converted with CInt. A non-numeric reply throws to the caller, because
-            ' there is no Try here.
+            ' The reply, up to its terminator, is converted with CInt. A non-numeric reply throws to
+            ' the caller, because there is no Try here.
             vol = Space(128)
 
             ' Get the volume for the passed channel.
             mciSendString("status " & Trim$(m_SoundName) & " left " & "volume", vol, 128, 0)
 
             ' Return the converted string to an integer.
-            Return CInt(vol)
+            Return CInt(Split(vol, Chr(0))(0))
         End Get
         Set(ByVal Value As Integer)
             Dim rValue As String    ' The return value (which is zero).
@@ -219,7 +219,7 @@ Public Class clsSound
             mciSendString("status " & Trim$(m_SoundName) & " right " & "volume", vol, 128, 0)
 
             ' Return the converted string to an integer.
-            Return CInt(vol)
+            Return CInt(Split(vol, Chr(0))(0))
         End Get
         Set(ByVal Value As Integer)
             Dim rValue As String    ' The return value (which is zero).

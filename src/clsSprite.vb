@@ -114,9 +114,9 @@ Public Class clsSprite
     ''' </summary>
     Public Overloads Sub Draw(ByVal BmpSource As Image, ByVal WinHandle As IntPtr)
         Try
-            Dim scrGraph As Graphics = Graphics.FromHwnd(WinHandle)
-            scrGraph.DrawImageUnscaled(BmpSource, Location.X, Location.Y)
-            scrGraph.Dispose()
+            Using scrGraph As Graphics = Graphics.FromHwnd(WinHandle)
+                scrGraph.DrawImageUnscaled(BmpSource, Location.X, Location.Y)
+            End Using
         Catch
             ' Ignore Errors
         End Try

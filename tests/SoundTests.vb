@@ -6,6 +6,8 @@ Public Class SoundTests
         sound.SoundName = "soundtest"
         sound.FileName = Application.StartupPath & "\TankVsUFO.exe"
         sound.MMOpen()
+        sound.Volume = 800
+        Assert.Equal(800, sound.Volume)
         sound.MMPlay(Nothing)
         Assert.True(sound.IsPlaying)
         sound.MMStop()
