@@ -94,37 +94,37 @@ Public Class clsGameEngine
 
     'movement of the UFOs
     Sub MoveUFO()
-        Dim x As Integer = 0
-        Dim y As Integer = 0
-        Dim BulletsNum As Integer = NumOfUFOs - 1
+        Dim Distance As Integer = 0
         Dim CurrentBullet As Integer = 0
+        Dim LastUFO As Integer = NumOfUFOs - 1
+        Dim CurrentUFO As Integer = 0
         Dim currRnd As Integer = 0
         Dim vel_X As Integer = 0
         Dim vel_Y As Integer = 0
 
         Randomize()
         '
-        For CurrentBullet = x To BulletsNum
+        For CurrentUFO = 0 To LastUFO
             'crashing, it falls down
-            If objUFO(CurrentBullet).Crashing = True Then
-                vel_X = objUFO(CurrentBullet).Velocity.X
+            If objUFO(CurrentUFO).Crashing = True Then
+                vel_X = objUFO(CurrentUFO).Velocity.X
                 ' With the usual horizontal speed of 3 the saucer falls 12 px a frame.
                 vel_Y = Math.Abs(vel_X) + 9
-                objUFO(currentBullet).Velocity.Y = vel_Y
+                objUFO(CurrentUFO).Velocity.Y = vel_Y
                 'Goes wild
             Else
                 'left and right 5% chance
-                vel_X = objUFO(currentBullet).Velocity.X
+                vel_X = objUFO(CurrentUFO).Velocity.X
                 ' Rnd is in [0,1), and assigning to Integer rounds. Values 0 to 4 come from
                 ' Rnd*100 up to 4.5, so the chance is about 4.5%.
                 currRnd = Math.Abs(Rnd() * 100)
                 If currRnd < 5 Then '5% chance
                     ' vel_X was read before the flip, so the new direction shows only from the
                     ' next frame.
-                    objUFO(currentBullet).Velocity.X = -objUFO(currentBullet).Velocity.X
+                    objUFO(CurrentUFO).Velocity.X = -objUFO(CurrentUFO).Velocity.X
                 End If
                 'Up or dowm 5% chance
-                vel_Y = objUFO(currentBullet).Velocity.Y
+                vel_Y = objUFO(CurrentUFO).Velocity.Y
                 currRnd = Math.Abs(Rnd() * 100)
                 If currRnd < 5 Then '5% chance
                     ' The new vertical speed depends on the horizontal one. vel_X = 3 gives 0 to
@@ -135,18 +135,18 @@ Public Class clsGameEngine
                         vel_Y = -1 * vel_Y
                     End If
                 End If
-                objUFO(currentBullet).Velocity.Y = vel_Y
+                objUFO(CurrentUFO).Velocity.Y = vel_Y
                 'see if tank is below it, it will try to avoid the bullets
-                For y = 0 To BulletsPerTank - 1
+                For CurrentBullet = 0 To BulletsPerTank - 1
                     ' The distance is the larger of the two axis gaps, measured to the saucer's
                     ' next position. Because the same value is tested against both limits, the
                     ' smaller limit decides.
-                    x = Math.Max(Math.Abs((objTank.Bullets(y).Location.X + objTank.Bullets(y).CenterX) - _
-                        (objUFO(CurrentBullet).Location.X + vel_X + objUFO(currentBullet).CenterX)), _
-                        Math.Abs((objTank.Bullets(y).Location.Y + objTank.Bullets(y).CenterY) - _
-                        (objUFO(CurrentBullet).Location.Y + vel_Y + objUFO(currentBullet).CenterY)))
+                    Distance = Math.Max(Math.Abs((objTank.Bullets(CurrentBullet).Location.X + objTank.Bullets(CurrentBullet).CenterX) - _
+                        (objUFO(CurrentUFO).Location.X + vel_X + objUFO(CurrentUFO).CenterX)), _
+                        Math.Abs((objTank.Bullets(CurrentBullet).Location.Y + objTank.Bullets(CurrentBullet).CenterY) - _
+                        (objUFO(CurrentUFO).Location.Y + vel_Y + objUFO(CurrentUFO).CenterY)))
                     'hit??
-                    If objTank.Bullets(y).OffScreen = False And x < ((objTank.Bullets(y).IMAGE_SIZE.X - 2) / 2 + objUFO(CurrentBullet).IMAGE_SIZE.X / 2) And x < ((objTank.Bullets(y).IMAGE_SIZE.Y - 2) / 2 + objUFO(CurrentBullet).IMAGE_SIZE.Y / 3) Then
+                    If objTank.Bullets(CurrentBullet).OffScreen = False And Distance < ((objTank.Bullets(CurrentBullet).IMAGE_SIZE.X - 2) / 2 + objUFO(CurrentUFO).IMAGE_SIZE.X / 2) And Distance < ((objTank.Bullets(CurrentBullet).IMAGE_SIZE.Y - 2) / 2 + objUFO(CurrentUFO).IMAGE_SIZE.Y / 3) Then
                         ' Only the local vel_X flips, so the dodge lasts for this frame's move
                         ' alone.
                         vel_X = -vel_X
@@ -155,31 +155,31 @@ Public Class clsGameEngine
                 Next
             End If
             'Move it
-            objUFO(CurrentBullet).Move(objUFO(currentBullet).Location.X + vel_X, objUFO(currentBullet).Location.Y + vel_Y, ScreenHeight, ScreenWidth, BackgroundImage, ScreenWinHandle)
+            objUFO(CurrentUFO).Move(objUFO(CurrentUFO).Location.X + vel_X, objUFO(CurrentUFO).Location.Y + vel_Y, ScreenHeight, ScreenWidth, BackgroundImage, ScreenWinHandle)
             'if Not crashing we check for walls
-            If objUFO(CurrentBullet).Crashing = False Then
+            If objUFO(CurrentUFO).Crashing = False Then
                 ' Move has already run, so the bounce takes effect on the next frame.
-                If objUFO(currentBullet).Location.X < 0 Or objUFO(currentBullet).Location.X > ScreenWidth - objUFO(CurrentBullet).IMAGE_SIZE.X Then
-                    objUFO(currentBullet).Velocity.X = -objUFO(currentBullet).Velocity.X
+                If objUFO(CurrentUFO).Location.X < 0 Or objUFO(CurrentUFO).Location.X > ScreenWidth - objUFO(CurrentUFO).IMAGE_SIZE.X Then
+                    objUFO(CurrentUFO).Velocity.X = -objUFO(CurrentUFO).Velocity.X
                 End If
                 ' Saucers bounce off the middle of the field. With ScreenHeight 600 and a 40 px
                 ' saucer, the lower turn point is 280.
-                If objUFO(currentBullet).Location.Y < 0 Or objUFO(currentBullet).Location.Y > (ScreenHeight - objUFO(CurrentBullet).IMAGE_SIZE.Y) / 2 Then
-                    objUFO(currentBullet).Velocity.Y = -objUFO(currentBullet).Velocity.Y
+                If objUFO(CurrentUFO).Location.Y < 0 Or objUFO(CurrentUFO).Location.Y > (ScreenHeight - objUFO(CurrentUFO).IMAGE_SIZE.Y) / 2 Then
+                    objUFO(CurrentUFO).Velocity.Y = -objUFO(CurrentUFO).Velocity.Y
                 End If
             Else 'otherwise we check for the ground (parachute whatever)
-                If objUFO(CurrentBullet).Location.Y >= ScreenHeight - objUFO(currentBullet).IMAGE_SIZE.Y Then
+                If objUFO(CurrentUFO).Location.Y >= ScreenHeight - objUFO(CurrentUFO).IMAGE_SIZE.Y Then
                     ' Crashed or OffScreen saucers are removed and respawned by CheckCollision.
-                    objUFO(CurrentBullet).Crashed = True
+                    objUFO(CurrentUFO).Crashed = True
                 End If
-                If objUFO(currentBullet).Location.X < 0 Or objUFO(currentBullet).Location.X > ScreenWidth - objUFO(CurrentBullet).IMAGE_SIZE.X Then
-                    objUFO(CurrentBullet).OffScreen = True
+                If objUFO(CurrentUFO).Location.X < 0 Or objUFO(CurrentUFO).Location.X > ScreenWidth - objUFO(CurrentUFO).IMAGE_SIZE.X Then
+                    objUFO(CurrentUFO).OffScreen = True
                 End If
             End If
             'should we fire back
             currRnd = Math.Abs(Rnd() * 100)
             ' A 15% chance each frame, and the shot is only fired if a bullet slot is free.
-            If currRnd < 15 Then UFOShoot(currentbullet)
+            If currRnd < 15 Then UFOShoot(CurrentUFO)
             Application.DoEvents()
         Next
     End Sub
@@ -310,7 +310,7 @@ Public Class clsGameEngine
 
     'handles bullet movement and checks for collision
     Sub MoveBullets()
-        Dim cntr1, cntr2, tmp_X, Vel_X, currEnemies, vel_Y, currentBullet As Integer
+        Dim cntr1, cntr2, Distance, BulletVel_Y, currEnemies, vel_Y, currentBullet As Integer
         currEnemies = 0
         vel_Y = 0
         ' The tank gets the same reset to 3 px a frame. A stopped tank stays stopped.
@@ -329,14 +329,13 @@ Public Class clsGameEngine
         'check each tank bullet against UFOs and UFO bullets
         For currentBullet = 0 To BulletsPerTank - 1
             If Not (objTank.Bullets(currentBullet).OffScreen) Then 'only process bullets on screen
-                ' Bullets move only vertically, and Vel_X carries their Velocity.Y.
-                Vel_X = objTank.Bullets(currentBullet).Velocity.Y
-                objTank.Bullets(currentBullet).Move(objTank.Bullets(currentBullet).Location.X, objTank.Bullets(currentBullet).Location.Y + vel_x, ScreenHeight, ScreenWidth, BackgroundImage, ScreenWinHandle)
+                BulletVel_Y = objTank.Bullets(currentBullet).Velocity.Y
+                objTank.Bullets(currentBullet).Move(objTank.Bullets(currentBullet).Location.X, objTank.Bullets(currentBullet).Location.Y + BulletVel_Y, ScreenHeight, ScreenWidth, BackgroundImage, ScreenWinHandle)
                 For cntr1 = 0 To NumOfUFOs - 1 ' for each UFO on screen
                     'get distance
-                    tmp_X = Math.Max(Math.Abs((objTank.Bullets(currentBullet).Location.X + objTank.Bullets(currentBullet).CenterX) - (objUFO(cntr1).Location.X + objUFO(cntr1).CenterX)), Math.Abs((objTank.Bullets(currentBullet).Location.Y + objTank.Bullets(currentBullet).CenterY) - (objUFO(cntr1).Location.Y + objUFO(cntr1).CenterY)))
+                    Distance = Math.Max(Math.Abs((objTank.Bullets(currentBullet).Location.X + objTank.Bullets(currentBullet).CenterX) - (objUFO(cntr1).Location.X + objUFO(cntr1).CenterX)), Math.Abs((objTank.Bullets(currentBullet).Location.Y + objTank.Bullets(currentBullet).CenterY) - (objUFO(cntr1).Location.Y + objUFO(cntr1).CenterY)))
                     'see if ufo got hit
-                    If tmp_X < ((objTank.Bullets(currentBullet).IMAGE_SIZE.X - 2) / 2 + objUFO(cntr1).IMAGE_SIZE.X / 2) And tmp_X < ((objTank.Bullets(currentBullet).IMAGE_SIZE.Y - 2) / 2 + objUFO(cntr1).IMAGE_SIZE.Y / 3) Then
+                    If Distance < ((objTank.Bullets(currentBullet).IMAGE_SIZE.X - 2) / 2 + objUFO(cntr1).IMAGE_SIZE.X / 2) And Distance < ((objTank.Bullets(currentBullet).IMAGE_SIZE.Y - 2) / 2 + objUFO(cntr1).IMAGE_SIZE.Y / 3) Then
                         objUFO(cntr1).IsHit = True
                         objTank.Bullets(currentBullet).OffScreen = True 'remove bullet from screen
                         objTank.Bullets(currentBullet).UnDraw(BackgroundImage, ScreenWinHandle)
@@ -348,8 +347,8 @@ Public Class clsGameEngine
                     End If
                     'check bullet vs bullet
                     For cntr2 = 0 To BulletsPerUFO - 1 ' for each ufo bullets
-                        tmp_X = Math.Max(Math.Abs((objTank.Bullets(currentBullet).Location.X + objTank.Bullets(currentBullet).CenterX) - (objUFO(cntr1).Bullets(cntr2).Location.X + objUFO(cntr1).Bullets(cntr2).CenterX)), Math.Abs((objTank.Bullets(currentBullet).Location.Y + objTank.Bullets(currentBullet).CenterY) - (objUFO(cntr1).Bullets(cntr2).Location.Y + objUFO(cntr1).Bullets(cntr2).CenterY)))
-                        If objUFO(cntr1).Bullets(cntr2).OffScreen = False And tmp_X < ((objTank.Bullets(currentBullet).IMAGE_SIZE.X - 2) / 2 + (objUFO(cntr1).Bullets(cntr2).IMAGE_SIZE.X - 2) / 2) And tmp_X < ((objTank.Bullets(currentBullet).IMAGE_SIZE.Y - 2) / 2 + (objUFO(cntr1).Bullets(cntr2).IMAGE_SIZE.Y - 2) / 2) Then
+                        Distance = Math.Max(Math.Abs((objTank.Bullets(currentBullet).Location.X + objTank.Bullets(currentBullet).CenterX) - (objUFO(cntr1).Bullets(cntr2).Location.X + objUFO(cntr1).Bullets(cntr2).CenterX)), Math.Abs((objTank.Bullets(currentBullet).Location.Y + objTank.Bullets(currentBullet).CenterY) - (objUFO(cntr1).Bullets(cntr2).Location.Y + objUFO(cntr1).Bullets(cntr2).CenterY)))
+                        If objUFO(cntr1).Bullets(cntr2).OffScreen = False And Distance < ((objTank.Bullets(currentBullet).IMAGE_SIZE.X - 2) / 2 + (objUFO(cntr1).Bullets(cntr2).IMAGE_SIZE.X - 2) / 2) And Distance < ((objTank.Bullets(currentBullet).IMAGE_SIZE.Y - 2) / 2 + (objUFO(cntr1).Bullets(cntr2).IMAGE_SIZE.Y - 2) / 2) Then
                             objTank.Bullets(currentBullet).OffScreen = True 'remove bullet from screen
                             objTank.Bullets(currentBullet).UnDraw(BackgroundImage, ScreenWinHandle)
                             objUFO(cntr1).Bullets(cntr2).OffScreen = True 'remove bullet from screen
@@ -371,18 +370,18 @@ Public Class clsGameEngine
         'Check UFOs bullets and crash vs tank
         For cntr1 = 0 To NumOfUFOs - 1 ' for each UFO 
             'get distance vs tank
-            tmp_X = Math.Max(Math.Abs((objUFO(cntr1).Location.X + objUFO(cntr1).CenterX) - (objTank.Location.X + objTank.CenterX)), Math.Abs((objUFO(cntr1).Location.Y + objUFO(cntr1).CenterY) - (objTank.Location.Y + objTank.CenterY)))
+            Distance = Math.Max(Math.Abs((objUFO(cntr1).Location.X + objUFO(cntr1).CenterX) - (objTank.Location.X + objTank.CenterX)), Math.Abs((objUFO(cntr1).Location.Y + objUFO(cntr1).CenterY) - (objTank.Location.Y + objTank.CenterY)))
             ' A saucer touching the tank costs the tank a life and sends that saucer to respawn.
-            If tmp_X < ((objUFO(cntr1).IMAGE_SIZE.X - 2) / 2 + objTank.IMAGE_SIZE.X / 2) And tmp_X < ((objUFO(cntr1).IMAGE_SIZE.Y - 2) / 2 + objTank.IMAGE_SIZE.Y / 2) Then
+            If Distance < ((objUFO(cntr1).IMAGE_SIZE.X - 2) / 2 + objTank.IMAGE_SIZE.X / 2) And Distance < ((objUFO(cntr1).IMAGE_SIZE.Y - 2) / 2 + objTank.IMAGE_SIZE.Y / 2) Then
                 objTank.IsHit = True
                 objUFO(cntr1).Crashed = True
             End If
             For currentBullet = 0 To BulletsPerUFO - 1 'For each bullet
                 If Not (objUFO(cntr1).Bullets(currentBullet).OffScreen) Then 'only process bullets on screen
-                    Vel_X = objUFO(cntr1).Bullets(currentBullet).Velocity.Y
-                    objUFO(cntr1).Bullets(currentBullet).Move(objUFO(cntr1).Bullets(currentBullet).Location.X, objUFO(cntr1).Bullets(currentBullet).Location.Y + Vel_X, ScreenHeight, ScreenWidth, BackgroundImage, ScreenWinHandle)
-                    tmp_X = Math.Max(Math.Abs((objUFO(cntr1).Bullets(currentBullet).Location.X + objUFO(cntr1).Bullets(currentBullet).CenterX) - (objTank.Location.X + objTank.CenterX)), Math.Abs((objUFO(cntr1).Bullets(currentBullet).Location.Y + objUFO(cntr1).Bullets(currentBullet).CenterY) - (objTank.Location.Y + objTank.CenterY)))
-                    If tmp_X < ((objUFO(cntr1).Bullets(currentBullet).IMAGE_SIZE.X - 2) / 2 + objTank.IMAGE_SIZE.X / 2) And tmp_X < ((objUFO(cntr1).Bullets(currentBullet).IMAGE_SIZE.Y - 2) / 2 + objTank.IMAGE_SIZE.Y / 2) Then
+                    BulletVel_Y = objUFO(cntr1).Bullets(currentBullet).Velocity.Y
+                    objUFO(cntr1).Bullets(currentBullet).Move(objUFO(cntr1).Bullets(currentBullet).Location.X, objUFO(cntr1).Bullets(currentBullet).Location.Y + BulletVel_Y, ScreenHeight, ScreenWidth, BackgroundImage, ScreenWinHandle)
+                    Distance = Math.Max(Math.Abs((objUFO(cntr1).Bullets(currentBullet).Location.X + objUFO(cntr1).Bullets(currentBullet).CenterX) - (objTank.Location.X + objTank.CenterX)), Math.Abs((objUFO(cntr1).Bullets(currentBullet).Location.Y + objUFO(cntr1).Bullets(currentBullet).CenterY) - (objTank.Location.Y + objTank.CenterY)))
+                    If Distance < ((objUFO(cntr1).Bullets(currentBullet).IMAGE_SIZE.X - 2) / 2 + objTank.IMAGE_SIZE.X / 2) And Distance < ((objUFO(cntr1).Bullets(currentBullet).IMAGE_SIZE.Y - 2) / 2 + objTank.IMAGE_SIZE.Y / 2) Then
                         objTank.IsHit = True
                         objUFO(cntr1).Bullets(currentBullet).OffScreen = True 'remove bullet from screen
                         objUFO(cntr1).Bullets(currentBullet).UnDraw(BackgroundImage, ScreenWinHandle)
