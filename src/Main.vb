@@ -7,9 +7,9 @@ Module Main
 
     Public Sub main()
 
-        Dim objFirstTime As Boolean            'Passes along whether its the first time playing or not'
+        Dim blnFirstTime As Boolean            'Passes along whether its the first time playing or not'
 
-        objFirstTime = True
+        blnFirstTime = True
         objGame = New clsGameEngine
 
         '// get a splash form and have it centered
@@ -17,18 +17,14 @@ Module Main
         sForm = New frmSplash()
 
         '//Play the intro music'
-        Dim track As Object
-        Dim SoundEffect As New clsSound
 
         clsGameEngine.ScreenHeight = 464
         clsGameEngine.ScreenWidth = 544
 
         objGame.FileName = Application.StartupPath & "\Sounds\intro.mid"
         objGame.MMOpen()
-        objGame.MMPlay(track)
+        objGame.MMPlay(Nothing)
         objGame.Volume = 800
-
-        '//READ DOCUMENTATION:  Additions must be made here.'
 
 #Region " Splash Form Code "
 
@@ -54,8 +50,8 @@ Module Main
                 If Not objGame.Paused Then
                     ' On the first unpaused frame the intro is stopped, so the check below loads
                     ' the background track.
-                    If objFirstTime Then
-                        objFirstTime = False
+                    If blnFirstTime Then
+                        blnFirstTime = False
                         objGame.MMStop()
                         objGame.MMClose()
                     End If
@@ -63,12 +59,12 @@ Module Main
                     'Restart the background music when it stops playing.'
 
                     If objGame.IsPlaying = False Then
-                        objFirstTime = False
+                        blnFirstTime = False
                         objGame.MMClose()
                         objGame.FileName = Application.StartupPath & "\Sounds\background.mid"
                         objGame.MMOpen()
                         objGame.Volume = 900
-                        objGame.MMPlay(track)
+                        objGame.MMPlay(Nothing)
                     End If
                     '// Do our rendering here
                     objGame.Render()
@@ -90,14 +86,14 @@ Module Main
                 Application.DoEvents()
             Loop
             '// Make sure we turn off sound if it goes off for some reason'
-            If objFirstTime = False Then
+            If blnFirstTime = False Then
                 objGame.MMStop()
                 objGame.MMClose()
                 ' Resetting the flag makes the next game stop the menu music on its first frame,
                 ' and lets the block below start it now.
-                objFirstTime = True
+                blnFirstTime = True
             End If
-            If objFirstTime = True Then
+            If blnFirstTime = True Then
                 'Play the menu music.... which is the intro.'
                 If objGame.IsPlaying = False Then
 
@@ -105,7 +101,7 @@ Module Main
                     objGame.FileName = Application.StartupPath & "\Sounds\intro.mid"
                     objGame.Volume = 800
                     objGame.MMOpen()
-                    objGame.MMPlay(track)
+                    objGame.MMPlay(Nothing)
                 End If
             End If
 
