@@ -231,7 +231,6 @@ Public Class clsGameEngine
     'creates UFOs
     Private Sub CreateUFO()
         Dim cntr As Integer = 0
-        Dim cntr2 As Integer = 0
         ReDim objUFO(NumOfUFOs - 1)
         ' Only indexes 0 to 5 get a saucer. With more than six, objUFO(cntr) is still Nothing at
         ' the Index assignment. Even indexes start moving right, and odd ones start against the
@@ -280,7 +279,6 @@ Public Class clsGameEngine
     'creates game messages
     Private Sub CreateGameMessages()
         Dim cntr As Integer = 0
-        Dim cntr2 As Integer = 0
         ' NumOfMessages must not exceed the size of objGameMessages, which holds indexes 0 to 3.
         ' Redraw relies on 0 = game over, 1 = paused, 2 = tank wins and 3 = UFO wins.
         For cntr = 0 To NumOfMessages - 1
@@ -433,15 +431,15 @@ Public Class clsGameEngine
 
     'Checks for UFOs Crashed Vs Tank
     Public Sub CheckCollision()
-        Dim cntr, currRnd, cntr1 As Integer
+        Dim cntr, currRnd As Integer
         For cntr = 0 To NumOfUFOs - 1
-            If CBool(objUFO(cntr).OffScreen) Or (objUFO(cntr).Crashed = True) Then
+            If objUFO(cntr).OffScreen Or (objUFO(cntr).Crashed = True) Then
                 objUFO(cntr).UnDraw(BackgroundImage, ScreenWinHandle)
                 ' Randomize without an argument reseeds from the system timer on every call.
                 Randomize()
                 ' CInt gives 0 to 100, and values 0 to 50 choose the left edge, slightly more than
                 ' half the time.
-                currRnd = CInt(CSng(Rnd() * 100))
+                currRnd = CInt(Rnd() * 100)
                 If currRnd < 51 Then
                     objUFO(cntr).Location.X = 0
                     objUFO(cntr).Velocity.X = 3
@@ -451,7 +449,7 @@ Public Class clsGameEngine
                 End If
                 ' The respawn height is 0 to 232 px. Clearing all four flags lets the saucer be
                 ' scored again.
-                currRnd = CInt(CSng(Rnd() * 232))
+                currRnd = CInt(Rnd() * 232)
                 objUFO(cntr).Location.Y = currRnd
                 objUFO(cntr).IsHit = False
                 objUFO(cntr).Crashing = False

@@ -101,7 +101,7 @@ Public Class clsSprite
             Dim scrGraph As Graphics = Graphics.FromHwnd(WinHandle)
 
             ' Drawn at the bitmap's native size. Nothing persists, so a window repaint wipes it.
-            scrGraph.DrawImageUnscaled(CType(BmpSource, Bitmap), Location.X, Location.Y)
+            scrGraph.DrawImageUnscaled(BmpSource, Location.X, Location.Y)
 
             scrGraph.Dispose()
         Catch
